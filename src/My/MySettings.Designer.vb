@@ -96,4 +96,14 @@ Namespace My
             End Set
         End Property
     End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.WindowsApplication1.My.MySettings
+            Get
+                Return Global.WindowsApplication1.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
