@@ -42,6 +42,11 @@ Friend Module Aiuto
         Return Finestra().ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
     End Function
 
+    ' The Tags: each item's name on disk, whatever its preview shows.
+    Friend Function NomiSulDisco() As String()
+        Return Finestra().ListView1.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)).ToArray()
+    End Function
+
     Friend Sub Seleziona(ByVal ParamArray indici() As Integer)
         For Each item As ListViewItem In Finestra().ListView1.Items
             item.Selected = indici.Contains(item.Index)

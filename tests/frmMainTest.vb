@@ -90,8 +90,9 @@ Public Class frmMainTest
         Seleziona(0, 1)
         f.txtNome.Text = "x"
         Modale(AddressOf f.cmdAnteprima.PerformClick)
+        Assert.NotEqual(NomiSulDisco(), Nomi())
         f.cmdUndo.PerformClick()
-        Assert.Equal(f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Tag), Nomi())
+        Assert.Equal(NomiSulDisco(), Nomi())
         Assert.False(f.cmdUndo.Enabled)
         Assert.False(f.cmdDone.Enabled)
     End Sub
@@ -109,7 +110,7 @@ Public Class frmMainTest
         Assert.Equal(1, Modale(AddressOf f.cmdDone.PerformClick).Count)
         Assert.Equal(attesi.OrderBy(Function(n) n), Directory.GetFiles(cartella).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
         Assert.Equal(attesi.OrderBy(Function(n) n), Nomi().OrderBy(Function(n) n))
-        Assert.Equal(Nomi(), f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Tag))
+        Assert.Equal(Nomi(), NomiSulDisco())
         Assert.False(f.cmdDone.Enabled)
     End Sub
 
@@ -122,7 +123,7 @@ Public Class frmMainTest
             f.txtNome.Text = dati.Item2
             f.txtConta.Text = dati.Item3
             Assert.Equal({"Rinomina file"}, Modale(AddressOf f.cmdAnteprima.PerformClick))
-            Assert.Equal(f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Tag), Nomi())
+            Assert.Equal(NomiSulDisco(), Nomi())
             Assert.False(f.cmdDone.Enabled)
         Next
         ' Only the counter alone takes an empty name.
