@@ -37,6 +37,8 @@ Module Module1
         frmMain.ListView1.Items.Clear()
 
         frmMain.ToolStripStatusLabel2.Visible = True
+        ' renameFile sets its own Maximum; the listing counts in percent.
+        frmMain.ToolStripStatusLabel2.Maximum = 100
 
         frmMain.PictureBox1.Image = Nothing
 
@@ -211,9 +213,9 @@ Module Module1
             Next
         ElseIf frmMain.RadioButton2.Checked = True Then
             For Each oItemLst In frmMain.ListView1.SelectedItems
-                ' Drops the last four characters, so "photo.jpg" becomes "photo". The extension is
-                ' added back later through getExstension.
-                strRinomina = Mid(oItemLst.Tag, 1, Len(oItemLst.Tag) - 4)
+                ' Drops the extension that getExstension gives, so "photo.jpg" becomes "photo" and
+                ' "photo.tiff" becomes "photo". The extension is added back later through getExstension.
+                strRinomina = Mid(oItemLst.Tag, 1, Len(oItemLst.Tag) - Len(getExstension(oItemLst.Tag)))
                 newCount = getZeri(newCount, nzeri)
                 If frmMain.rbDopo.Checked = True Then
                     oItemLst.Text = newName & strRinomina & newCount & getExstension(oItemLst.Tag)
@@ -226,7 +228,7 @@ Module Module1
             Next
         ElseIf frmMain.RadioButton3.Checked = True Then
             For Each oItemLst In frmMain.ListView1.SelectedItems
-                strRinomina = Mid(oItemLst.Tag, 1, Len(oItemLst.Tag) - 4)
+                strRinomina = Mid(oItemLst.Tag, 1, Len(oItemLst.Tag) - Len(getExstension(oItemLst.Tag)))
                 newCount = getZeri(newCount, nzeri)
                 If frmMain.rbDopo.Checked = True Then
                     oItemLst.Text = strRinomina & newName & newCount & getExstension(oItemLst.Tag)
@@ -239,7 +241,7 @@ Module Module1
             Next
         ElseIf frmMain.RadioButton4.Checked = True Then
             For Each oItemLst In frmMain.ListView1.SelectedItems
-                strRinomina = Mid(oItemLst.Tag, 1, Len(oItemLst.Tag) - 4)
+                strRinomina = Mid(oItemLst.Tag, 1, Len(oItemLst.Tag) - Len(getExstension(oItemLst.Tag)))
                 newCount = getZeri(newCount, nzeri)
                 If frmMain.rbDopo.Checked = True Then
                     oItemLst.Text = newCount & getExstension(oItemLst.Tag)
@@ -293,8 +295,9 @@ analisi:
                 nomeFile = frmMain.ListView1.Items(n).Text
                 ' Renames go in list order. If one fails, for example because the target name is
                 ' already taken, the handler shows the message and stops. Earlier renames stay on
-                ' disk and the list is not reloaded.
+                ' disk and their Tags take the new names, so a retry renames only the rest.
                 My.Computer.FileSystem.RenameFile(dirFile, nomeFile)
+                frmMain.ListView1.Items(n).Tag = nomeFile
             End If
 
             frmMain.ToolStripStatusLabel2.Value = n
@@ -323,6 +326,7 @@ fine:
 
 analisi:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Rinomina file")
+        frmMain.ToolStripStatusLabel2.Visible = False
         Resume fine
 
     End Sub

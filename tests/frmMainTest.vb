@@ -59,9 +59,10 @@ Public Class frmMainTest
     <Fact>
     Public Sub AnteprimaNeiQuattroModelli()
         Dim f = Finestra()
-        Apri("a.jpg", "b.jpg", "c.jpg")
+        Apri("a.jpg", "b.jpg", "c.tiff")
         Seleziona(0, 2)
         Dim vecchio = Function(i As Integer) Path.GetFileNameWithoutExtension(f.ListView1.Items(i).Tag)
+        Dim estensione = Function(i As Integer) Path.GetExtension(f.ListView1.Items(i).Tag)
         f.txtNome.Text = "x"
         f.txtConta.Text = "9"
         f.numZeri.Value = 2
@@ -73,9 +74,9 @@ Public Class frmMainTest
                 f.rbDopo.Checked = dopo
                 f.rbPrima.Checked = Not dopo
                 Assert.Empty(Modale(AddressOf f.cmdAnteprima.PerformClick))
-                Dim modello = If(dopo, caso.Item2, caso.Item3) & ".jpg"
-                Assert.Equal({String.Format(modello, vecchio(0), "009"), f.ListView1.Items(1).Tag,
-                              String.Format(modello, vecchio(2), "010")}, Nomi())
+                Dim modello = If(dopo, caso.Item2, caso.Item3)
+                Assert.Equal({String.Format(modello, vecchio(0), "009") & estensione(0), f.ListView1.Items(1).Tag,
+                              String.Format(modello, vecchio(2), "010") & estensione(2)}, Nomi())
             Next
         Next
         Assert.True(f.cmdDone.Enabled)
