@@ -36,9 +36,9 @@ Module Module1
 
         frmMain.ListView1.Items.Clear()
 
-        frmMain.ToolStripStatusLabel2.Visible = True
+        frmMain.ToolStripProgressBar1.Visible = True
         ' renameFile sets its own Maximum; the listing counts in percent.
-        frmMain.ToolStripStatusLabel2.Maximum = 100
+        frmMain.ToolStripProgressBar1.Maximum = 100
 
         frmMain.PictureBox1.Image = Nothing
 
@@ -74,16 +74,16 @@ Module Module1
 
 
                 oListViewItem.SubItems.Add(k & " Kb")
-                frmMain.ToolStripStatusLabel2.Value = ((i / (AllFile.Count - 1)) * 100)
+                frmMain.ToolStripProgressBar1.Value = ((i / (AllFile.Count - 1)) * 100)
 
             Catch ex As Exception
                 Exit Try
             End Try
         Next
 
-        frmMain.ToolStripStatusLabel2.Value = 0
+        frmMain.ToolStripProgressBar1.Value = 0
 
-        frmMain.ToolStripStatusLabel2.Visible = False
+        frmMain.ToolStripProgressBar1.Visible = False
 
         Try
 
@@ -276,14 +276,14 @@ analisi:
         Dim i As Short
         Dim n As Short
 
-        frmMain.ToolStripStatusLabel2.Visible = True
+        frmMain.ToolStripProgressBar1.Visible = True
 
         Count = 0
         i = 0
         Count = frmMain.ListView1.Items.Count - 1
 
         ' Maximum is the last index, so the bar is full on the last item.
-        frmMain.ToolStripStatusLabel2.Maximum = Count
+        frmMain.ToolStripProgressBar1.Maximum = Count
 
         For n = 0 To Count
 
@@ -300,7 +300,7 @@ analisi:
                 frmMain.ListView1.Items(n).Tag = nomeFile
             End If
 
-            frmMain.ToolStripStatusLabel2.Value = n
+            frmMain.ToolStripProgressBar1.Value = n
 
         Next
 
@@ -319,14 +319,14 @@ analisi:
         frmMain.cmdUndo.Enabled = False
         frmMain.cmdDone.Enabled = False
 
-        frmMain.ToolStripStatusLabel2.Visible = False
+        frmMain.ToolStripProgressBar1.Visible = False
 
 fine:
         Exit Sub
 
 analisi:
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Rinomina file")
-        frmMain.ToolStripStatusLabel2.Visible = False
+        frmMain.ToolStripProgressBar1.Visible = False
         Resume fine
 
     End Sub

@@ -42,7 +42,7 @@ Partial Class frmMain
         Me.cmdDone = New Button
         Me.StatusStrip1 = New StatusStrip
         Me.ToolStripStatusLabel1 = New ToolStripStatusLabel
-        Me.ToolStripStatusLabel2 = New ToolStripProgressBar
+        Me.ToolStripProgressBar1 = New ToolStripProgressBar
         Me.FolderBrowserDialog1 = New FolderBrowserDialog
         '
         'TextBox1
@@ -158,8 +158,8 @@ Partial Class frmMain
         '
         'StatusStrip1
         '
-        Me.StatusStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripStatusLabel1, Me.ToolStripStatusLabel2})
-        Me.ToolStripStatusLabel2.Visible = False
+        Me.StatusStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripStatusLabel1, Me.ToolStripProgressBar1})
+        Me.ToolStripProgressBar1.Visible = False
         '
         'frmMain
         '
@@ -196,6 +196,6 @@ Partial Class frmMain
     Friend WithEvents cmdDone As Button
     Friend WithEvents StatusStrip1 As StatusStrip
     Friend WithEvents ToolStripStatusLabel1 As ToolStripStatusLabel
-    Friend WithEvents ToolStripStatusLabel2 As ToolStripProgressBar
+    Friend WithEvents ToolStripProgressBar1 As ToolStripProgressBar
     Friend WithEvents FolderBrowserDialog1 As FolderBrowserDialog
 End Class
