@@ -60,10 +60,10 @@ Module Module1
                 If frmMain.CheckBoxData.Checked = False Then
                     oListViewItem.SubItems.Add(CStr(oFileInfo.CreationTime))
                 Else
-                    Dim t As ExifWorks
-                    t = New ExifWorks(AllFile.Item(i).ToString)
-                    oListViewItem.SubItems.Add(CStr(t.DateTimeDigitized))
-                    t.Dispose()
+                    Dim oExif As ExifWorks
+                    oExif = New ExifWorks(AllFile.Item(i).ToString)
+                    oListViewItem.SubItems.Add(CStr(oExif.DateTimeDigitized))
+                    oExif.Dispose()
                 End If
 
                 ' Size is shown in whole units of 1000 bytes, so 123456 bytes gives 123.
@@ -454,7 +454,7 @@ analisi:
     ''' Shows two message boxes for every property item: its index and its value decoded as ASCII.
     ''' Only ArgumentException is caught.
     ''' </summary>
-    Private Sub GetEncoderInfo(ByVal myImage As String)
+    Private Sub ShowPropertyItems(ByVal myImage As String)
         Try
             ' Create an Image object.
             Dim myImageFile As System.Drawing.Image
