@@ -4,18 +4,12 @@ Option Explicit On
 Module Module1
 
     Public Sub getListFolderFile(ByVal curPathFolder As String)
-        Dim curAppPath As String
         Dim vExstension() As String
-        Dim myPicture As String
         Dim myFile As String
-        Dim NameFile() As String
         Dim i As Short
-        Dim oListViewItem As New ListViewItem
-        Dim vExstension2() As String
+        Dim oListViewItem As ListViewItem
         Dim oFileInfo As System.IO.FileInfo
-        Dim oEnc As New System.Text.ASCIIEncoding
         Dim picSize As Single
-        Dim dateComInfo(3) As String
         Dim AllFile As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
 
         ReDim vExstension(0)
@@ -47,13 +41,13 @@ Module Module1
         For i = 0 To AllFile.Count - 1
             Try
 
-                myFile = My.Computer.FileSystem.GetName(AllFile.Item(i).ToString)
+                myFile = My.Computer.FileSystem.GetName(AllFile.Item(i))
 
                 oListViewItem = frmMain.ListView1.Items.Add(myFile)
                 ' Tag holds the original name, which previewFile and renameFile compare against
                 ' Text.
                 oListViewItem.Tag = myFile
-                oFileInfo = My.Computer.FileSystem.GetFileInfo(AllFile.Item(i).ToString)
+                oFileInfo = My.Computer.FileSystem.GetFileInfo(AllFile.Item(i))
 
                 ' When checked, the column shows the EXIF digitized date instead of the file
                 ' system creation time.
@@ -61,7 +55,7 @@ Module Module1
                     oListViewItem.SubItems.Add(CStr(oFileInfo.CreationTime))
                 Else
                     Dim oExif As ExifWorks
-                    oExif = New ExifWorks(AllFile.Item(i).ToString)
+                    oExif = New ExifWorks(AllFile.Item(i))
                     oListViewItem.SubItems.Add(CStr(oExif.DateTimeDigitized))
                     oExif.Dispose()
                 End If
@@ -69,11 +63,7 @@ Module Module1
                 ' Size is shown in whole units of 1000 bytes, so 123456 bytes gives 123.
                 picSize = oFileInfo.Length / 1000
                 picSize = Int(picSize)
-                Dim k As String
-                k = FormatNumber(picSize, "0.000")
-
-
-                oListViewItem.SubItems.Add(k & " Kb")
+                oListViewItem.SubItems.Add(FormatNumber(picSize, "0.000") & " Kb")
                 frmMain.ToolStripProgressBar1.Value = ((i / (AllFile.Count - 1)) * 100)
 
             Catch ex As Exception
@@ -111,8 +101,7 @@ Module Module1
         On Error GoTo analisi
 
         Dim strRinomina As String
-        Dim suffisso As String
-        Dim oItemLst As New ListViewItem
+        Dim oItemLst As ListViewItem
 
         ' Tag keeps the file's current name on disk. Resetting Text from it clears any earlier
         ' preview, so unselected items show their real names.
@@ -168,7 +157,6 @@ Module Module1
         End If
 
         newCount = Val(newCount)
-        nzeri = Val(nzeri)
 
         If frmMain.ListView1.SelectedItems.Count = 0 Then
             MsgBox("Nessuna stringa da rinominare", MsgBoxStyle.Exclamation, "Rinomina file")
@@ -465,7 +453,7 @@ analisi:
                          myImageFile.PropertyItems
             Dim StringProperty As New System.Text.ASCIIEncoding
 
-            Dim count, j As Integer
+            Dim count As Integer
             count = 0
             For Each myPropertyItem As System.Drawing.Imaging.PropertyItem In myPropertyItems
 
